@@ -18,6 +18,7 @@ Public Class Form1
             Dim str As String = "$GPRMC," & Date.UtcNow.ToString("HHmmss") & ".00,,,,,,,," & Date.UtcNow.ToString("ddMMyy")
             Label_send_time.Text = str
             SerialPort1.WriteLine(str)
+            If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso SerialPort1.BytesToRead > 0 Then SerialPort1_DataReceived(SerialPort1, Nothing) 'Mono raises no DataReceived
         End If
     End Sub
 
@@ -68,10 +69,13 @@ Public Class Form1
     Private Sub trackbar_update() 'Slide Bar max/min update
         Label_brightness_value.Text = TrackBar_brightness.Value
         ' This keeps period minus brightness, the off-time sent to the clock, within
-        ' Min_off_time..Max_off_time (12..31). The TrackBar clamps its Value to the new range.
+        ' Min_off_time..Max_off_time (12..31). The TrackBar of .NET Framework clamps its Value to
+        ' the new range; Mono's does not, so the Value is clamped here as well.
         TrackBar_period.Maximum = Max_off_time + TrackBar_brightness.Value
         TrackBar_period.Minimum = Min_off_time + TrackBar_brightness.Value
+        TrackBar_period.Value = Math.Min(Math.Max(TrackBar_period.Value, TrackBar_period.Minimum), TrackBar_period.Maximum)
         Label_period_value.Text = TrackBar_period.Value
+        Label_Hz.Text = calc_Hz() & " Hz"
     End Sub
 
     Private Sub TrackBar_brightness_Scroll(sender As Object, e As EventArgs) Handles TrackBar_brightness.Scroll
@@ -138,7 +142,6 @@ Public Class Form1
         If Val <> -99 Then   'limmit
             TextBox_cal.Text = Val - 1
         End If
-        DateTimePicker1.Value = CDate("2000/1/1 7:00")
     End Sub
 
     ''' <summary>
@@ -175,6 +178,7 @@ Public Class Form1
         ' brightness. Assigning a Value outside the old range throws ArgumentOutOfRangeException.
         TrackBar_period.Value = TrackBar_brightness.Value + Integer.Parse(str(4)) * 10 + Integer.Parse(str(5))
         Label_period_value.Text = TrackBar_period.Value
+        Label_Hz.Text = calc_Hz() & " Hz"
         DateTimePicker1.Value = CDate("2000/1/1 " & str(7) & str(8) & str(9) & str(10) & str(11))
         ' Default_on_time is &HD (13), so this reads the alarm flag at index 13 of a reply laid
         ' out like "R13,22,07:00,E,+05".
@@ -215,10 +219,7 @@ Public Class Form1
                         ' Default_off_time is &H16 (22), so this joins indices 19 to 22: the four
                         ' hex checksum digits that follow the 18-character body and one separator.
                         readstr = buf_read(19) & buf_read(20) & buf_read(21) & buf_read(Default_off_time)
-                        ' Non-hex text throws FormatException, which the IOException handler below
-                        ' does not catch.
-                        check16_recieve = Convert.ToUInt16(readstr, 16)
-                        If check16 <> check16_recieve Then
+                        If Not UInt16.TryParse(readstr, Globalization.NumberStyles.HexNumber, Nothing, check16_recieve) OrElse check16 <> check16_recieve Then
                             MsgBox("CRCチェックサム通信エラー " & Chr(13) & "通信が途中で途切れたもしくはノイズ" & Chr(13) & "再起動してやり直す", 48, "ERROR")
                         Else    'valid response
                             ' Only replies starting with "R" update the controls. Other lines that
@@ -236,6 +237,7 @@ Public Class Form1
                         buf_read_index += 1
                         Exit Select
                 End Select
+                b = SerialPort1.BytesToRead
             Loop
 
         Catch ex As IO.IOException
