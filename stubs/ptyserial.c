@@ -24,13 +24,11 @@ int ioctl(int fd, unsigned long request, ...)
 	if (!real_ioctl)
 		real_ioctl = (int (*)(int, unsigned long, ...))dlsym(RTLD_NEXT, "ioctl");
 	r = real_ioctl(fd, request, arg);
-	if (r == -1 && errno == ENOTTY && request == TIOCMGET) {
+	if (r == -1 && errno == ENOTTY && request == TIOCMGET)
 		*(int *)arg = modem_lines;
-		return 0;
-	}
-	if (r == -1 && errno == ENOTTY && request == TIOCMSET) {
+	else if (r == -1 && errno == ENOTTY && request == TIOCMSET)
 		modem_lines = *(const int *)arg;
-		return 0;
-	}
-	return r;
+	else
+		return r;
+	return 0;
 }
