@@ -46,6 +46,7 @@ Public Class Form1
     End Sub
 
     Private Sub ListBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListBox1.SelectedIndexChanged 'set port when select list
+        If SerialPort1.IsOpen Then SerialPort1.Close() 'another port is chosen
         SerialPort1.PortName = ListBox1.SelectedItem
         Try
             SerialPort1.Open()
@@ -215,6 +216,9 @@ Public Class Form1
                         Exit Select
                     Case Chr(10)
                         buf_read_index = 0
+                        ' A line too short for the checksum, or a line feed before any text, is padded
+                        ' with spaces to be checked like any other line.
+                        buf_read = (buf_read & "").PadRight(Default_off_time + 1)
                         check16 = crc16(&HFFFF, buf_read, 18)
                         ' Default_off_time is &H16 (22), so this joins indices 19 to 22: the four
                         ' hex checksum digits that follow the 18-character body and one separator.

@@ -47,7 +47,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub ConnectLoadsTheClocksSettings()
-        Using clock As New StandIn("15,25,06:30,E,-12", "/dev/ttyUSB92"), form As Form1 = Open()
+        Using clock As New StandIn("15,25,06:30,E,-12", "/dev/ttyUSB92"), other As New StandIn("13,22,07:00,D,+00", "/dev/ttyUSB96"), form As Form1 = Open()
             Connect(form, clock)
             Assert.Equal("$#?", form.Label_send_setup.Text)
             Assert.True(clock.Printed("<< $#?"))
@@ -60,6 +60,23 @@ Public Class JobTests
             Assert.True(form.RadioButton_ON.Checked)
             Assert.False(form.RadioButton_OFF.Checked)
             Assert.Equal("-12", form.TextBox_cal.Text)
+
+            ' A line cut short fails the check, and a port chosen next loads its clock's reply.
+            Dim shown As New List(Of String)
+            Using closer As New Timer() With {.Interval = 100}
+                AddHandler closer.Tick, Sub()
+                                            For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot form).ToList()
+                                                shown.Add(box.Text)
+                                                box.Close()
+                                            Next
+                                        End Sub
+                closer.Start()
+                clock.Send("R1")
+                StandIn.Pump(Function() shown.Count > 0, 5)
+                form.ListBox1.SelectedItem = other.Port
+                Assert.True(StandIn.Pump(Function() form.Label_recieve_setup.Text = "R13,22,07:00,D,+00 2275", 10), "no reply from " & other.Port)
+            End Using
+            Assert.Equal({"ERROR"}, shown)
         End Using
     End Sub
 

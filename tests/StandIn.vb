@@ -1,5 +1,5 @@
 ' Starts the clock stand-in of stubs/ (its dll named by CLOCK_STANDIN, set by stubs/run) on a
-' port of its own, and keeps the lines it prints.
+' port of its own, keeps the lines it prints and hands it lines to send.
 Public Class StandIn
     Implements IDisposable
 
@@ -12,6 +12,7 @@ Public Class StandIn
         Dim info As New ProcessStartInfo("dotnet", """" & Environment.GetEnvironmentVariable("CLOCK_STANDIN") & """ " & settings & " " & port)
         info.UseShellExecute = False
         info.RedirectStandardOutput = True
+        info.RedirectStandardInput = True
         process = Process.Start(info)
         AddHandler process.OutputDataReceived, Sub(s, e)
                                                    If e.Data IsNot Nothing Then SyncLock lines : lines.Add(e.Data) : End SyncLock
@@ -25,6 +26,11 @@ Public Class StandIn
             Return lines.Contains(line)
         End SyncLock
     End Function
+
+    Public Sub Send(line As String)
+        process.StandardInput.WriteLine(line)
+        process.StandardInput.Flush()
+    End Sub
 
     ' Runs the window's messages, and so its timer, until done is true or the time is up.
     Public Shared Function Pump(done As Func(Of Boolean), seconds As Integer) As Boolean

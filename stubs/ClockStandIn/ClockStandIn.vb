@@ -2,7 +2,8 @@
 ' links its slave side to a serial port name (default /dev/ttyUSB0) and answers on it as the
 ' clock does, from its own settings: $#? asks for them, $#C sets them, $GPRMC sets its clock.
 ' Usage: ClockStandIn [bb,oo,HH:mm,E|D,±cc] [port]   (first settings, as 13,22,07:00,D,+00)
-' It prints each line it receives (<<) and sends (>>) on standard output.
+' It prints each line it receives (<<) and sends (>>) on standard output, and sends each line
+' given on standard input as it is, as a line cut short or noise on the wire would arrive.
 
 Module ClockStandIn
     Const O_RDWR As Integer = 2
@@ -56,6 +57,16 @@ Module ClockStandIn
         If New FileInfo(port).LinkTarget IsNot Nothing Then File.Delete(port) ' a link left by a stand-in that was killed
         File.CreateSymbolicLink(port, slave_name)
         Console.WriteLine("clock on " & port & " -> " & slave_name)
+
+        Dim typed As New Threading.Thread(Sub()
+                                              Dim str As String = Console.ReadLine()
+                                              Do While str IsNot Nothing
+                                                  send(str)
+                                                  str = Console.ReadLine()
+                                              Loop
+                                          End Sub)
+        typed.IsBackground = True
+        typed.Start()
 
         Dim line As New Text.StringBuilder()
         Dim buf(255) As Byte
@@ -111,7 +122,10 @@ Module ClockStandIn
 
     Sub reply()
         Dim body As String = "R" & brightness.ToString("D2") & "," & off_time.ToString("D2") & "," & alarm & "," & alarm_flag & "," & correction
-        Dim str As String = body & " " & crc16(body, body.Length).ToString("X4")
+        send(body & " " & crc16(body, body.Length).ToString("X4"))
+    End Sub
+
+    Sub send(str As String)
         Console.WriteLine(">> " & str)
         Dim bytes As Byte() = Text.Encoding.ASCII.GetBytes(str & vbCrLf)
         write(master, bytes, New IntPtr(bytes.Length))
