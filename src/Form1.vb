@@ -181,9 +181,8 @@ Public Class Form1
         Label_period_value.Text = TrackBar_period.Value
         Label_Hz.Text = calc_Hz() & " Hz"
         DateTimePicker1.Value = CDate("2000/1/1 " & str(7) & str(8) & str(9) & str(10) & str(11))
-        ' Default_on_time is &HD (13), so this reads the alarm flag at index 13 of a reply laid
-        ' out like "R13,22,07:00,E,+05".
-        If str(Default_on_time) = "E" Then
+        ' This reads the alarm flag at index 13 of a reply laid out like "R13,22,07:00,E,+05".
+        If str(13) = "E" Then
             RadioButton_ON.Checked = True
             RadioButton_OFF.Checked = False
         Else
@@ -218,11 +217,11 @@ Public Class Form1
                         buf_read_index = 0
                         ' A line too short for the checksum, or a line feed before any text, is padded
                         ' with spaces to be checked like any other line.
-                        buf_read = (buf_read & "").PadRight(Default_off_time + 1)
+                        buf_read = (buf_read & "").PadRight(23)
                         check16 = crc16(&HFFFF, buf_read, 18)
-                        ' Default_off_time is &H16 (22), so this joins indices 19 to 22: the four
-                        ' hex checksum digits that follow the 18-character body and one separator.
-                        readstr = buf_read(19) & buf_read(20) & buf_read(21) & buf_read(Default_off_time)
+                        ' This joins indices 19 to 22: the four hex checksum digits that follow the
+                        ' 18-character body and one separator.
+                        readstr = buf_read(19) & buf_read(20) & buf_read(21) & buf_read(22)
                         If Not UInt16.TryParse(readstr, Globalization.NumberStyles.HexNumber, Nothing, check16_recieve) OrElse check16 <> check16_recieve Then
                             MsgBox("CRCチェックサム通信エラー " & Chr(13) & "通信が途中で途切れたもしくはノイズ" & Chr(13) & "再起動してやり直す", 48, "ERROR")
                         Else    'valid response
